@@ -84,6 +84,15 @@ Partial Public Class frmPrincipal
 
 #End Region
 
+    Private Sub lanzarPrincipal()
+        InitializeComponent()
+        formPrincipal = Me
+    End Sub
+
+    Private Sub AbroConexionInformes()
+        con_asist = New ConexionNet(cn)
+    End Sub
+
     Private Sub cmd_Salir_Click(sender As Object, e As EventArgs) Handles cmd_Salir.Click
         formPrincipal = Nothing
         Me.Close()
@@ -344,6 +353,26 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
+
+    ''' <summary>
+    ''' Makes sure the folder that CrearArchivo writes into exists. False when it can't be made.
+    ''' </summary>
+    Private Function generarMail() As Boolean
+        Try
+            Directory.CreateDirectory(Application.StartupPath & "\datos\logs")
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    Private Function ObtenerVersionPrograma() As String
+        Return Application.ProductVersion
+    End Function
+
+    Private Function ObtenerInfoLogin() As String
+        Return Environment.UserName
+    End Function
 
     Public Sub CrearArchivo(ByVal cadena As String)
         Dim Ruta As String = Application.StartupPath & "\datos\logs\" & txtEmail.Text.Split("@")(0) & ".txt"

@@ -1,0 +1,55 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Drives frmPrincipal under Xvfb as the program joins it. The stand-in database is one in-memory
+''' SQLite database that every ConexionNet shares.
+''' </summary>
+Public Class FrmPrincipalTests
+
+    Private Shared Function Abrir(Optional nombreBD As String = Nothing) As frmPrincipal
+        Dim f As New frmPrincipal()
+        f.Show()
+        Application.DoEvents()
+        If nombreBD IsNot Nothing Then
+            GetType(frmPrincipal).GetField("NombreBaseDatos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, nombreBD)
+        End If
+        Return f
+    End Function
+
+    <Fact>
+    Sub Inicio_MuestraTelefonosYDistribuidor()
+        Dim f As frmPrincipal = Abrir()
+        Assert.Same(f, formPrincipal)
+        Assert.Equal(9, f.gridTelefonos.Rows.Count)
+        Assert.Equal("+34 555000101", f.gridTelefonos.Rows(0).Cells("Column1").Value)
+        Assert.Equal("Autofinanciación | Instalaciones", f.gridTelefonos.Rows(8).Cells("Column2").Value)
+        Assert.Equal("Ralveto SA", f.Label40.Text)
+        Assert.Equal("info@ralveto.example", f.Label10.Text)
+        Assert.True(f.txtConsulta.Focused)
+        Assert.Equal(Color.LightYellow, f.Label2.BackColor)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub OtroPrograma_AbreLaVentanaConSuConexion()
+        Dim f As New frmPrincipal(Nothing, "WD01", "BFEB", "FS1322")
+        f.Show()
+        Assert.Same(f, formPrincipal)
+        Assert.Equal(9, f.gridTelefonos.Rows.Count)
+        Assert.Equal(12, f.ObtenerUltimoValorAuditoria())
+        f.Close()
+    End Sub
+
+    <Theory>
+    <InlineData("ADVERSA2024", "VALRADEX Consulting", "info@soltetra.example")>
+    <InlineData("gestionALRINIX", "Gestoría Delta", "info@gestoriadelta.example")>
+    <InlineData("adversa", "Ralveto SA", "info@ralveto.example")>
+    Sub PantallaInicial_EligeDistribuidorPorBaseDeDatos(nombreBD As String, distribuidor As String, email As String)
+        Dim f As frmPrincipal = Abrir(nombreBD)
+        f.PantallaInicial()
+        Assert.Equal(distribuidor, f.Label40.Text)
+        Assert.Equal(email, f.Label10.Text)
+        f.Close()
+    End Sub
+
+End Class
