@@ -182,6 +182,19 @@ Partial Public Class frmPrincipal
     Private Sub txtTelefono_LostFocus(sender As Object, e As EventArgs) Handles txtTelefono.LostFocus, txtEmail.LostFocus, txtConsulta.LostFocus
         sender.BackColor = System.Drawing.Color.White
     End Sub
+    ''' <summary>
+    ''' The on-screen keys write into txtActivo, the box that had the focus last; bt_ce empties it.
+    ''' </summary>
+    Private Sub bt_0_Click(sender As Object, e As EventArgs) Handles bt_0.Click, bt_1.Click, bt_2.Click, bt_3.Click, bt_4.Click, bt_5.Click, bt_6.Click, bt_7.Click, bt_8.Click, bt_9.Click, bt_ce.Click,
+            Button3.Click, Button4.Click, Button5.Click, Button6.Click, Button7.Click, Button8.Click, Button9.Click, Button10.Click, Button11.Click, Button12.Click, Button13.Click, Button14.Click, Button15.Click, Button16.Click, Button17.Click, Button18.Click, Button19.Click,
+            Button20.Click, Button21.Click, Button22.Click, Button23.Click, Button24.Click, Button25.Click, Button26.Click, Button27.Click, Button28.Click, Button29.Click, Button30.Click, Button31.Click, Button32.Click, Button33.Click, Button34.Click, Button35.Click, Button36.Click
+        If sender Is bt_ce Then
+            txtActivo.Text = ""
+        Else
+            txtActivo.Text &= sender.Text
+        End If
+        txtActivo.Focus()
+    End Sub
     Private Sub rbB4A_CheckedChanged(sender As Object, e As EventArgs)
         Panel2.Visible = True
 

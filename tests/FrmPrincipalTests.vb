@@ -52,4 +52,49 @@ Public Class FrmPrincipalTests
         f.Close()
     End Sub
 
+    <Fact>
+    Sub Continuar_PideEmailSoloConConsulta()
+        Dim f As frmPrincipal = Abrir()
+        f.Button2.PerformClick()
+        Assert.False(f.Panel3.Visible)
+        Assert.True(f.txtConsulta.Focused)
+        f.txtConsulta.Text = "No imprime"
+        f.Button2.PerformClick()
+        Assert.True(f.Panel3.Visible)
+        Assert.True(f.txtEmail.Focused)
+        Assert.Equal(Color.LightYellow, f.txtEmail.BackColor)
+        Assert.Equal(Color.White, f.txtConsulta.BackColor)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub Teclado_EscribeEnLaCajaConFocoYCeLaVacia()
+        Dim f As frmPrincipal = Abrir()
+        f.txtConsulta.Text = "No imprime"
+        f.Button2.PerformClick()
+        f.Button3.PerformClick()
+        f.Button29.PerformClick()
+        Assert.Equal("a@", f.txtEmail.Text)
+        Assert.True(f.txtEmail.Focused)
+        f.bt_ce.PerformClick()
+        Assert.Equal("", f.txtEmail.Text)
+        Assert.Equal("No imprime", f.txtConsulta.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub Salir_CierraLaVentanaYTerminaElPrograma()
+        Dim abierta As frmPrincipal = Nothing
+        Dim reloj As New Timer With {.Interval = 200}
+        AddHandler reloj.Tick, Sub()
+                                   reloj.Stop()
+                                   abierta = formPrincipal
+                                   abierta.cmd_Salir.PerformClick()
+                               End Sub
+        reloj.Start()
+        Inicio.Main()
+        Assert.True(abierta.IsDisposed)
+        Assert.Null(formPrincipal)
+    End Sub
+
 End Class
