@@ -203,9 +203,7 @@ Partial Public Class frmPrincipal
 
     Private Sub cmdEnviar_Click(sender As Object, e As EventArgs) Handles cmdEnviar.Click
         If IsValidEmail(txtEmail.Text) Then
-            enviarmail()
-            ' This runs after enviarmail whatever it did, including when generarMail returned
-            ' False and its own message was shown.
+            If Not enviarmail() Then Return
             Dim msg As MsgBoxResult = MsgBox("Hemos recibido su mensaje.", vbInformation, "")
 
             formPrincipal = Nothing
@@ -244,7 +242,7 @@ Partial Public Class frmPrincipal
 
     End Sub
 
-    Private Sub enviarmail()
+    Private Function enviarmail() As Boolean
         If generarMail() Then
 
             Dim soporteTécnico As String = ""
@@ -261,10 +259,10 @@ Partial Public Class frmPrincipal
                 soporteTécnico = IIf(IsDBNull(drTrad("NomUsuario")) = True, "", drTrad("NomUsuario"))
             End If
             ' The table name carries the same _disco & _proc prefix as _baseInformes.
-            ' _destinatarios stays "" when no row matches.
+            ' _destinatarios stays "" when no row matches or Correo is null.
             Dim drTrad2 As DataTableReader = conx.ConsultaBD_DataTableReader("SELECT * FROM " & _disco & _proc & "ProgramasGestion WHERE Funcion ='SWTrafico'")
             If drTrad2.Read Then
-                _destinatarios = drTrad2("Correo")
+                _destinatarios = IIf(IsDBNull(drTrad2("Correo")) = True, "", drTrad2("Correo"))
             End If
 
             remitente = "avisos@ralveto.example"
@@ -360,11 +358,13 @@ Partial Public Class frmPrincipal
 
             Dim envio As New ServicioCorreos.EnviarCorreo(conx, soporteTécnico, "Whatsapp por: " & cliente & " - " & soporteTécnico, cuerpo, datosCorreo, destinatarios, "", "Asistencia")
             envio.EnviarAsistencia()
+            Return True
 
         Else
             MsgBox("Error al generar el correo.", vbInformation, "")
+            Return False
         End If
-    End Sub
+    End Function
 
 
     ''' <summary>

@@ -211,8 +211,12 @@ Public Class FrmPrincipalTests
         If Directory.Exists(Logs) Then Directory.Delete(Logs, True)
         File.WriteAllText(Logs, "")
         Try
-            Assert.Equal({"Error al generar el correo.", "Hemos recibido su mensaje."}, Enviar(Abrir()))
+            Dim f As frmPrincipal = Abrir()
+            Assert.Equal({"Error al generar el correo."}, Enviar(f))
             Assert.False(Directory.Exists(CarpetaCorreo))
+            Assert.False(f.IsDisposed)
+            Assert.Equal("No imprime", f.txtConsulta.Text)
+            f.Close()
         Finally
             File.Delete(Logs)
         End Try
