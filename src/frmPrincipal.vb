@@ -76,7 +76,7 @@ Partial Public Class frmPrincipal
         _idiomaTraducido = "FS1322"
         Dim dtr As DataTableReader = conx.ConsultaBD_DataTableReader("SELECT * FROM Parametros")
         If dtr.Read Then
-            _idiomaTraducido = (IIf(IsDBNull(dtr("Idioma")) = True, "FS1322", dtr("Idioma")))
+            _idiomaTraducido = IIf(IsDBNull(dtr("Idioma")) = True, "FS1322", dtr("Idioma"))
         End If
 
         lanzarPrincipal()
@@ -204,7 +204,7 @@ Partial Public Class frmPrincipal
     Private Sub cmdEnviar_Click(sender As Object, e As EventArgs) Handles cmdEnviar.Click
         If IsValidEmail(txtEmail.Text) Then
             If Not enviarmail() Then Return
-            Dim msg As MsgBoxResult = MsgBox("Hemos recibido su mensaje.", vbInformation, "")
+            MsgBox("Hemos recibido su mensaje.", vbInformation, "")
 
             formPrincipal = Nothing
             Me.Close()
@@ -246,7 +246,6 @@ Partial Public Class frmPrincipal
         If generarMail() Then
 
             Dim soporteTécnico As String = ""
-            Dim remitente As String = ""
             Dim _destinatarios As String = ""
 
             Dim _pais As String = RegionInfo.CurrentRegion.EnglishName()
@@ -264,8 +263,6 @@ Partial Public Class frmPrincipal
             If drTrad2.Read Then
                 _destinatarios = IIf(IsDBNull(drTrad2("Correo")) = True, "", drTrad2("Correo"))
             End If
-
-            remitente = "avisos@ralveto.example"
 
 
             Dim tipoLic As Integer
@@ -327,7 +324,7 @@ Partial Public Class frmPrincipal
                 datosCorreo = "info@ralveto.example"
             End If
 
-            Dim version As String = CStr(ObtenerVersionPrograma())
+            Dim version As String = ObtenerVersionPrograma()
             Dim infologin As String = ObtenerInfoLogin()
             Dim ultimaEmpresa As String = CStr(ObtenerUltimoValorAuditoria())
 
