@@ -245,23 +245,23 @@ Partial Public Class frmPrincipal
     Private Function enviarmail() As Boolean
         If generarMail() Then
 
-            Dim soporteTécnico As String = ""
-            Dim _destinatarios As String = ""
+            Dim nomUsuario As String = ""
+            Dim correoTrafico As String = ""
 
-            Dim _pais As String = RegionInfo.CurrentRegion.EnglishName()
+            Dim pais As String = RegionInfo.CurrentRegion.EnglishName()
             Dim nomLic As String = "Desarrollo"
             Dim rslLic As String
             ' Only the first row is used. The value stays "" when the table is empty or NomUsuario
             ' is null.
-            Dim drTrad As DataTableReader = conx.ConsultaBD_DataTableReader("SELECT * FROM Usuarios")
-            If drTrad.Read Then
-                soporteTécnico = IIf(IsDBNull(drTrad("NomUsuario")) = True, "", drTrad("NomUsuario"))
+            Dim drUsuarios As DataTableReader = conx.ConsultaBD_DataTableReader("SELECT * FROM Usuarios")
+            If drUsuarios.Read Then
+                nomUsuario = IIf(IsDBNull(drUsuarios("NomUsuario")) = True, "", drUsuarios("NomUsuario"))
             End If
             ' The table name carries the same _disco & _proc prefix as _baseInformes.
-            ' _destinatarios stays "" when no row matches or Correo is null.
-            Dim drTrad2 As DataTableReader = conx.ConsultaBD_DataTableReader("SELECT * FROM " & _disco & _proc & "ProgramasGestion WHERE Funcion ='SWTrafico'")
-            If drTrad2.Read Then
-                _destinatarios = IIf(IsDBNull(drTrad2("Correo")) = True, "", drTrad2("Correo"))
+            ' correoTrafico stays "" when no row matches or Correo is null.
+            Dim drProgramas As DataTableReader = conx.ConsultaBD_DataTableReader("SELECT * FROM " & _disco & _proc & "ProgramasGestion WHERE Funcion ='SWTrafico'")
+            If drProgramas.Read Then
+                correoTrafico = IIf(IsDBNull(drProgramas("Correo")) = True, "", drProgramas("Correo"))
             End If
 
 
@@ -329,15 +329,15 @@ Partial Public Class frmPrincipal
             Dim ultimaEmpresa As String = CStr(ObtenerUltimoValorAuditoria())
 
             Dim cuerpo As String = "Mensaje enviado desde tu Gestion." & vbNewLine &
-                                    "Teléfono Móvil: " & soporteTécnico & vbNewLine &
+                                    "Teléfono Móvil: " & nomUsuario & vbNewLine &
                                     "Email: " & txtEmail.Text & vbNewLine &
                                     "Cliente: " & cliente & vbNewLine &
-                                    "Empresa: " & cliente & " - " & soporteTécnico & vbNewLine &
+                                    "Empresa: " & cliente & " - " & nomUsuario & vbNewLine &
                                     "Mensaje Transcrito: " & txtConsulta.Text & vbNewLine &
                                     "Fecha: " & Date.Now & vbNewLine &
-                                    "Correo: " & _destinatarios & vbNewLine &
+                                    "Correo: " & correoTrafico & vbNewLine &
                                     "Nº Teléfono: " & txtTelefono.Text & vbNewLine &
-                                    "País: " & _pais & vbNewLine &
+                                    "País: " & pais & vbNewLine &
                                     "Tipo de Licencia: " & nomLic & vbNewLine &
                                     "Disco: " & _disco & vbNewLine &
                                     "Procesador: " & _proc & vbNewLine &
@@ -348,12 +348,12 @@ Partial Public Class frmPrincipal
 
             CrearArchivo(txtEmail.Text & vbNewLine & cliente & vbNewLine & txtConsulta.Text & vbNewLine)
 
-            Dim destinatarios As New List(Of String)
+            Dim adjuntos As New List(Of String)
             ' This must stay the same path as Ruta in CrearArchivo. It points at the file written
             ' just above, so CrearArchivo has to run before the send.
-            destinatarios.Add(Application.StartupPath & "\datos\logs\" & txtEmail.Text.Split("@")(0) & ".txt")
+            adjuntos.Add(Application.StartupPath & "\datos\logs\" & txtEmail.Text.Split("@")(0) & ".txt")
 
-            Dim envio As New ServicioCorreos.EnviarCorreo(conx, soporteTécnico, "Whatsapp por: " & cliente & " - " & soporteTécnico, cuerpo, datosCorreo, destinatarios, "", "Asistencia")
+            Dim envio As New ServicioCorreos.EnviarCorreo(conx, nomUsuario, "Whatsapp por: " & cliente & " - " & nomUsuario, cuerpo, datosCorreo, adjuntos, "", "Asistencia")
             envio.EnviarAsistencia()
             Return True
 
